@@ -83,7 +83,7 @@ Public Class frmGPTChat
         System.Net.ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls12
 
         ' API endpoint
-        Dim apiUrl As String = "https://api.openai.com/v1/chat/completions"
+        Dim apiUrl As String = New System.Configuration.AppSettingsReader().GetValue("apiUrl", GetType(String)) & "/chat/completions"
 
         ' Prepare the HTTP request
         Dim httpRequest As HttpWebRequest = DirectCast(WebRequest.Create(apiUrl), HttpWebRequest)
@@ -103,6 +103,8 @@ Public Class frmGPTChat
         Dim httpResponse As HttpWebResponse = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
         Dim reader As New StreamReader(httpResponse.GetResponseStream())
         Dim responseText As String = reader.ReadToEnd()
+        ' Closing the response hands its connection back; without it, later sends wait for one.
+        httpResponse.Close()
 
         ' Parse the API response
         Dim serializer As New JavaScriptSerializer()

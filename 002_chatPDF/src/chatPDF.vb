@@ -8,7 +8,7 @@ Imports System.Text
 ''' </summary>
 Public Class chatPDF
     Private filePath As String
-    Const apiUrl As String = "https://api.chatpdf.com/v1"
+    ReadOnly apiUrl As String = New System.Configuration.AppSettingsReader().GetValue("apiUrl", GetType(String))
     Dim apikey As String
     Dim sourceId As String = String.Empty
     Dim responseBytes

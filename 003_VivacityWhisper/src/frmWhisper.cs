@@ -114,7 +114,7 @@ namespace Vivacity_Whisper
                             ms.Write(ascii.GetBytes("--" + boundary + "--\r\n"), 0, ascii.GetByteCount("--" + boundary + "--\r\n"));
 
                             // Make the POST request with the multipart/form-data byte array
-                            byte[] responsebytes = client.UploadData("https://api.openai.com/v1/audio/transcriptions", "POST", ms.ToArray());
+                            byte[] responsebytes = client.UploadData(new System.Configuration.AppSettingsReader().GetValue("apiUrl", typeof(string)) + "/audio/transcriptions", "POST", ms.ToArray());
                             string json = Encoding.UTF8.GetString(responsebytes);
 
                             JavaScriptSerializer jsSerializer = new JavaScriptSerializer();
@@ -211,7 +211,7 @@ namespace Vivacity_Whisper
                             ms.Write(ascii.GetBytes("--" + boundary + "--\r\n"), 0, ascii.GetByteCount("--" + boundary + "--\r\n"));
 
                             // Make the POST request to the translation endpoint with the multipart/form-data byte array
-                            byte[] responsebytes = client.UploadData("https://api.openai.com/v1/audio/translations", "POST", ms.ToArray());
+                            byte[] responsebytes = client.UploadData(new System.Configuration.AppSettingsReader().GetValue("apiUrl", typeof(string)) + "/audio/translations", "POST", ms.ToArray());
                             string json = Encoding.UTF8.GetString(responsebytes);
 
                             JavaScriptSerializer jsSerializer = new JavaScriptSerializer();
