@@ -143,7 +143,7 @@ namespace StandIn
                             return;
                         }
                     }
-                    var question = (Dictionary<string, object>)((ArrayList)chat["messages"])[((ArrayList)chat["messages"]).Count - 1];
+                    var question = ((ArrayList)chat["messages"]).Cast<Dictionary<string, object>>().Last();
                     Reply(context, 200, new Dictionary<string, object> { { "content", Sentences(document, (string)question["content"]) } });
                     break;
                 default:

@@ -61,9 +61,10 @@ Public Class ChatGPTTests
 
         Dim shown = Answer(Sub() Box("Button1").PerformClick(), file)
 
+        Dim saved = System.IO.File.ReadAllText(file)
         Assert.Equal({"Chat log exported successfully."}, shown)
-        Assert.Equal(Box("txtAnswer").Text, System.IO.File.ReadAllText(file))
-        Assert.Contains("You said: Hello there", System.IO.File.ReadAllText(file))
+        Assert.Equal(Box("txtAnswer").Text, saved)
+        Assert.Contains("You said: Hello there", saved)
         System.IO.File.Delete(file)
     End Sub
 
