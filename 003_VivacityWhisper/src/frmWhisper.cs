@@ -20,6 +20,9 @@ namespace Vivacity_Whisper
         /// the label instead.
         /// </summary>
         private string filePath;
+
+        /// <summary>The service's base address, from the apiUrl setting in App.config.</summary>
+        private readonly string apiUrl = (string)new System.Configuration.AppSettingsReader().GetValue("apiUrl", typeof(string));
         #endregion
 
         #region Constructors/Destructors
@@ -114,7 +117,7 @@ namespace Vivacity_Whisper
                             ms.Write(ascii.GetBytes("--" + boundary + "--\r\n"), 0, ascii.GetByteCount("--" + boundary + "--\r\n"));
 
                             // Make the POST request with the multipart/form-data byte array
-                            byte[] responsebytes = client.UploadData(new System.Configuration.AppSettingsReader().GetValue("apiUrl", typeof(string)) + "/audio/transcriptions", "POST", ms.ToArray());
+                            byte[] responsebytes = client.UploadData(apiUrl + "/audio/transcriptions", "POST", ms.ToArray());
                             string json = Encoding.UTF8.GetString(responsebytes);
 
                             JavaScriptSerializer jsSerializer = new JavaScriptSerializer();
@@ -211,7 +214,7 @@ namespace Vivacity_Whisper
                             ms.Write(ascii.GetBytes("--" + boundary + "--\r\n"), 0, ascii.GetByteCount("--" + boundary + "--\r\n"));
 
                             // Make the POST request to the translation endpoint with the multipart/form-data byte array
-                            byte[] responsebytes = client.UploadData(new System.Configuration.AppSettingsReader().GetValue("apiUrl", typeof(string)) + "/audio/translations", "POST", ms.ToArray());
+                            byte[] responsebytes = client.UploadData(apiUrl + "/audio/translations", "POST", ms.ToArray());
                             string json = Encoding.UTF8.GetString(responsebytes);
 
                             JavaScriptSerializer jsSerializer = new JavaScriptSerializer();
