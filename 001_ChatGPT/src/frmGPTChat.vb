@@ -100,11 +100,13 @@ Public Class frmGPTChat
         End Using
 
         ' Get the API response
-        Dim httpResponse As HttpWebResponse = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
-        Dim reader As New StreamReader(httpResponse.GetResponseStream())
-        Dim responseText As String = reader.ReadToEnd()
         ' Closing the response hands its connection back; without it, later sends wait for one.
-        httpResponse.Close()
+        Dim responseText As String
+        Using httpResponse As HttpWebResponse = DirectCast(httpRequest.GetResponse(), HttpWebResponse)
+            Using reader As New StreamReader(httpResponse.GetResponseStream())
+                responseText = reader.ReadToEnd()
+            End Using
+        End Using
 
         ' Parse the API response
         Dim serializer As New JavaScriptSerializer()
