@@ -1,6 +1,7 @@
 Imports System.Net
 Imports System.IO
 Imports System.Text
+Imports System.Text.RegularExpressions
 
 ''' <summary>
 ''' Every request runs synchronously through WebClient inside a click handler, so the window stops
@@ -26,9 +27,8 @@ Public Class chatPDF
     Private Sub uploadBtn_Click(sender As Object, e As EventArgs) Handles uploadBtn.Click
 
         apikey = apikeyTxt.Text
-        ' The path is read from Label2, which browse filled. After a successful upload the label
-        ' is overwritten with the source ID.
-        filePath = Label2.Text
+        ' The path is the one browse set. After a successful upload the label shows the source ID
+        ' in its place.
 
         Try
             Using client As New WebClient()
@@ -46,7 +46,7 @@ Public Class chatPDF
 
                 If Not String.IsNullOrEmpty(sourceId) Then
                     MessageBox.Show($"PDF uploaded. Source ID: {sourceId}")
-                    ' Delete takes its source ID from this label.
+                    ' The label only shows the source ID; delete reads the sourceId field.
                     Label2.Text = sourceId
                     Label2.Visible = True
                 Else
@@ -59,9 +59,9 @@ Public Class chatPDF
     End Sub
 
     ''' <summary>
-    ''' Writes the sourceId field as well as returning it. Summarize and send read that field, so
-    ''' this is what makes them usable after an upload. When no pair matches, the field's current
-    ''' value comes back unchanged.
+    ''' Writes the sourceId field as well as returning it. Summarize, send and delete read that
+    ''' field, so this is what makes them usable after an upload. When no pair matches, the field's
+    ''' current value comes back unchanged.
     ''' </summary>
     Private Function ParseSourceId(response As String) As String
         If response.StartsWith("{") AndAlso response.EndsWith("}") Then
@@ -89,7 +89,6 @@ Public Class chatPDF
 
     Private Sub deleteBtn_Click(sender As Object, e As EventArgs) Handles deleteBtn.Click
         apikey = apikeyTxt.Text
-        sourceId = Label2.Text
 
         If String.IsNullOrEmpty(sourceId) Then
             MsgBox("Please upload a PDF first.")
@@ -172,18 +171,18 @@ Public Class chatPDF
                 ' Re-escaping and then swapping \n and \r turns both JSON escape sequences and
                 ' real line breaks into Environment.NewLine. For the JSON text a\nb, PadQuotes
                 ' gives a\\nb, the next line gives a\ followed by a newline, and the backslash
-                ' strip leaves a, newline, b.
+                ' strip leaves a, newline, b. Tabs and \u escapes are turned back the same way.
                 responseContent = PadQuotes(responseContent)
                 responseContent = responseContent.Replace("\n", Environment.NewLine)
                 responseContent = responseContent.Replace("\r", Environment.NewLine)
+                responseContent = responseContent.Replace("\t", vbTab)
+                responseContent = Regex.Replace(responseContent, "\\u([0-9a-fA-F]{4})", Function(m) ChrW(Convert.ToInt32(m.Groups(1).Value, 16)))
                 responseContent = responseContent.Replace("\", "")
 
                 ' The prompt is logged after escaping, so line breaks and quotes in it appear as
                 ' \n and \".
                 chatTxt.Text += "Request" & ": " & prompt & vbCrLf
                 chatTxt.Text += $"[{currentHour}:{currentMinute}] LanvoNor: {responseContent}{Environment.NewLine}" & vbCrLf & vbCrLf
-
-                promptTxt.Text = ""
 
             End Using
         Catch ex As Exception
@@ -192,9 +191,9 @@ Public Class chatPDF
     End Sub
 
     ''' <summary>
-    ''' Returns the text after the first "content": key, up to the next closing brace or the end,
-    ''' with every double quote removed. The result is empty when the input is not wrapped in braces
-    ''' or has no such key.
+    ''' Returns the string value of the first "content": key (or, when that value is not a string,
+    ''' the text up to the next closing brace or the end), with every double quote removed. The
+    ''' result is empty when the input is not wrapped in braces or has no such key.
     ''' </summary>
     Private Function ParseJsonResponse(json As String) As String
         ' Remove the outer curly braces
@@ -205,7 +204,9 @@ Public Class chatPDF
             Dim pos As Integer = json.IndexOf("""content"":")
             If pos <> -1 Then
                 pos = json.IndexOf(":", pos) + 1
-                Dim endPos As Integer = json.IndexOf("}", pos)
+                ' The string ends at its first unescaped quote, as the text may hold braces.
+                Dim value As Match = Regex.Match(json.Substring(pos), "^\s*""(\\.|[^""\\])*""")
+                Dim endPos As Integer = If(value.Success, pos + value.Length, json.IndexOf("}", pos))
                 If endPos = -1 Then
                     endPos = json.Length
                 End If
@@ -257,6 +258,8 @@ Public Class chatPDF
                 responseContent = PadQuotes(responseContent)
                 responseContent = responseContent.Replace("\n", Environment.NewLine)
                 responseContent = responseContent.Replace("\r", Environment.NewLine)
+                responseContent = responseContent.Replace("\t", vbTab)
+                responseContent = Regex.Replace(responseContent, "\\u([0-9a-fA-F]{4})", Function(m) ChrW(Convert.ToInt32(m.Groups(1).Value, 16)))
                 responseContent = responseContent.Replace("\", "")
 
                 chatTxt.Text += "Request" & ": " & newPrompt & vbCrLf

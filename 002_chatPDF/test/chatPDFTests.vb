@@ -88,6 +88,8 @@ Public Class chatPDFTests
 
     <Fact>
     Public Sub DeleteFileForgetsTheSource()
+        Click("browseBtn", pdf)
+        Assert.Equal({"Please upload a PDF first."}, Click("deleteBtn"))
         Upload(pdf)
 
         Assert.Equal({"PDF deleted successfully."}, Click("deleteBtn"))
@@ -121,9 +123,15 @@ Public Class chatPDFTests
     End Sub
 
     <Fact>
-    Public Sub DeletingAnUnknownIdShowsTheServiceReply()
-        Box("apikeyTxt").Text = "pdf-key"
+    Public Sub DeletingASourceTheServiceNoLongerHasShowsItsReply()
+        Upload(pdf)
+        Dim id = Box("Label2").Text
+        Using client As New Net.WebClient()
+            client.Headers.Add("x-api-key", "pdf-key")
+            client.UploadString(ConfigurationManager.AppSettings("apiUrl") & "/sources/delete", "{""sources"": [""" & id & """]}")
+        End Using
 
-        Assert.Equal({"Error deleting PDF: {""error"":{""message"":""Source Label2 not found.""}}"}, Click("deleteBtn"))
+        Assert.Equal({"Error deleting PDF: {""error"":{""message"":""Source " & id & " not found.""}}"}, Click("deleteBtn"))
+
     End Sub
 End Class
