@@ -71,7 +71,7 @@ namespace Vivacity_Whisper
             // loadbtn
             this.loadbtn.BackColor = System.Drawing.Color.Transparent;
             this.loadbtn.FlatStyle = System.Windows.Forms.FlatStyle.Popup;
-            this.loadbtn.Font = new System.Drawing.Font("Cambria", (float)12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.loadbtn.Font = new System.Drawing.Font("Cambria", 12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.loadbtn.Location = new System.Drawing.Point(4, 19);
             this.loadbtn.Name = "loadbtn";
             this.loadbtn.Size = new System.Drawing.Size(156, 32);
@@ -80,7 +80,7 @@ namespace Vivacity_Whisper
             this.loadbtn.UseVisualStyleBackColor = false;
 
             // resulttxt
-            this.resulttxt.Font = new System.Drawing.Font("Cambria", (float)11F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.resulttxt.Font = new System.Drawing.Font("Cambria", 11F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.resulttxt.Location = new System.Drawing.Point(12, 155);
             this.resulttxt.Multiline = true;
             this.resulttxt.Name = "resulttxt";
@@ -91,7 +91,7 @@ namespace Vivacity_Whisper
             // transcrbtn
             this.transcrbtn.BackColor = System.Drawing.Color.Transparent;
             this.transcrbtn.FlatStyle = System.Windows.Forms.FlatStyle.Popup;
-            this.transcrbtn.Font = new System.Drawing.Font("Cambria", (float)12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.transcrbtn.Font = new System.Drawing.Font("Cambria", 12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.transcrbtn.Location = new System.Drawing.Point(192, 19);
             this.transcrbtn.Name = "transcrbtn";
             this.transcrbtn.Size = new System.Drawing.Size(156, 32);
@@ -102,7 +102,7 @@ namespace Vivacity_Whisper
             // Button1
             this.Button1.BackColor = System.Drawing.Color.Transparent;
             this.Button1.FlatStyle = System.Windows.Forms.FlatStyle.Popup;
-            this.Button1.Font = new System.Drawing.Font("Cambria", (float)12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.Button1.Font = new System.Drawing.Font("Cambria", 12F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.Button1.Location = new System.Drawing.Point(380, 19);
             this.Button1.Name = "Button1";
             this.Button1.Size = new System.Drawing.Size(156, 32);
@@ -120,7 +120,7 @@ namespace Vivacity_Whisper
             // LabelLoad
             this.LabelLoad.AutoSize = true;
             this.LabelLoad.BackColor = System.Drawing.Color.Transparent;
-            this.LabelLoad.Font = new System.Drawing.Font("Cambria", (float)9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.LabelLoad.Font = new System.Drawing.Font("Cambria", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.LabelLoad.Location = new System.Drawing.Point(6, 82);
             this.LabelLoad.Name = "LabelLoad";
             this.LabelLoad.Size = new System.Drawing.Size(71, 15);
@@ -142,7 +142,7 @@ namespace Vivacity_Whisper
             this.GroupBox1.Controls.Add(this.LabelLoad);
             this.GroupBox1.Controls.Add(this.Button1);
             this.GroupBox1.Controls.Add(this.filenamelabel);
-            this.GroupBox1.Font = new System.Drawing.Font("Cambria", (float)9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.GroupBox1.Font = new System.Drawing.Font("Cambria", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.GroupBox1.Location = new System.Drawing.Point(12, 12);
             this.GroupBox1.Name = "GroupBox1";
             this.GroupBox1.Size = new System.Drawing.Size(543, 100);
@@ -161,7 +161,7 @@ namespace Vivacity_Whisper
             // Label1
             this.Label1.AutoSize = true;
             this.Label1.BackColor = System.Drawing.Color.Transparent;
-            this.Label1.Font = new System.Drawing.Font("Cambria", (float)9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.Label1.Font = new System.Drawing.Font("Cambria", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.Label1.Location = new System.Drawing.Point(755, 158);
             this.Label1.Name = "Label1";
             this.Label1.Size = new System.Drawing.Size(74, 15);
@@ -171,7 +171,7 @@ namespace Vivacity_Whisper
             // Label2
             this.Label2.AutoSize = true;
             this.Label2.BackColor = System.Drawing.Color.Transparent;
-            this.Label2.Font = new System.Drawing.Font("Cambria", (float)9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.Label2.Font = new System.Drawing.Font("Cambria", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.Label2.Location = new System.Drawing.Point(12, 137);
             this.Label2.Name = "Label2";
             this.Label2.Size = new System.Drawing.Size(86, 15);
@@ -179,7 +179,7 @@ namespace Vivacity_Whisper
             this.Label2.Text = "Transcription:";
 
             // apikeytxt
-            this.apikeytxt.Font = new System.Drawing.Font("Cambria", (float)9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.apikeytxt.Font = new System.Drawing.Font("Cambria", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.apikeytxt.Location = new System.Drawing.Point(755, 49);
             this.apikeytxt.Name = "apikeytxt";
             this.apikeytxt.Size = new System.Drawing.Size(251, 22);
@@ -188,7 +188,7 @@ namespace Vivacity_Whisper
             // Label3
             this.Label3.AutoSize = true;
             this.Label3.BackColor = System.Drawing.Color.Transparent;
-            this.Label3.Font = new System.Drawing.Font("Cambria", (float)9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.Label3.Font = new System.Drawing.Font("Cambria", 9.75F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.Label3.Location = new System.Drawing.Point(696, 51);
             this.Label3.Name = "Label3";
             this.Label3.Size = new System.Drawing.Size(53, 15);
@@ -196,7 +196,7 @@ namespace Vivacity_Whisper
             this.Label3.Text = "API Key:";
 
             // frmWhisper
-            this.AutoScaleDimensions = new System.Drawing.SizeF((float)7F, (float)15F);
+            this.AutoScaleDimensions = new System.Drawing.SizeF(7F, 15F);
             this.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font;
             this.BackgroundImage = (System.Drawing.Image)resources.GetObject("$this.BackgroundImage");
             this.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch;
@@ -209,7 +209,7 @@ namespace Vivacity_Whisper
             this.Controls.Add(this.logtxt);
             this.Controls.Add(this.resulttxt);
             this.DoubleBuffered = true;
-            this.Font = new System.Drawing.Font("Microsoft Sans Serif", (float)9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
+            this.Font = new System.Drawing.Font("Microsoft Sans Serif", 9F, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, (byte)0);
             this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle;
             this.Icon = (System.Drawing.Icon)resources.GetObject("$this.Icon");
             this.Name = "frmWhisper";
