@@ -6,8 +6,6 @@ using System.Net;
 using System.Text;
 using System.Web.Script.Serialization;
 using System.Windows.Forms;
-using Microsoft.VisualBasic;
-using Microsoft.VisualBasic.CompilerServices;
 
 namespace Vivacity_Whisper
 {
@@ -46,9 +44,8 @@ namespace Vivacity_Whisper
              // chosen file stays active.
              if (openFileDialog.ShowDialog() == DialogResult.OK)
             {
-             // Get the path and file name when the user clicks "Open"
+             // Get the path when the user clicks "Open"
              filePath = openFileDialog.FileName;
-             string fileName = Path.GetFileName(filePath);
              
              // Display the file path in the label
                  filenamelabel.Text = filePath;
@@ -141,13 +138,7 @@ namespace Vivacity_Whisper
                     }
                     catch (Exception ex)
                     {
-                        // SetProjectError and ClearProjectError keep the Visual Basic Err object
-                        // in step with this exception. Everything else in the catch block only
-                        // shows the message.
-                        ProjectData.SetProjectError(ex);
-                        Exception ex3 = ex;
-                        MessageBox.Show("Error occurred: " + ex3.Message);
-                        ProjectData.ClearProjectError();
+                        MessageBox.Show("Error occurred: " + ex.Message);
                     }
                 }
             }
@@ -233,10 +224,7 @@ namespace Vivacity_Whisper
                     }
                     catch (Exception ex)
                     {
-                        ProjectData.SetProjectError(ex);
-                        Exception ex3 = ex;
-                        MessageBox.Show("Error occurred: " + ex3.Message);
-                        ProjectData.ClearProjectError();
+                        MessageBox.Show("Error occurred: " + ex.Message);
                     }
                 }
             }
