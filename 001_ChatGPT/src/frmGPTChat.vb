@@ -10,7 +10,6 @@ Public Class frmGPTChat
     Private chatHistory As New List(Of Dictionary(Of String, String)) ' To store conversation history
 
     Private Sub frmGPTChat_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim appReader = New System.Configuration.AppSettingsReader()
         sApiKey = TextBox1.Text
 
         If sApiKey = "" Then
